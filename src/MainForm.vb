@@ -58,6 +58,7 @@ Public Class MainForm
         main_container.Controls.Clear()
         main_container.Controls.Add(oSQLite)
         main_container.Dock = DockStyle.Fill
+        size_changed()
     End Sub
 
     Private Sub tsb_browser_Click(sender As Object, e As EventArgs) Handles tsb_browser.Click

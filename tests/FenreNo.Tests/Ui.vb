@@ -3,6 +3,8 @@ Imports System.Reflection
 Imports System.Runtime.ExceptionServices
 Imports System.Threading
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs the program's windows on a thread of their own, answers their modal dialogs from a timer
 ''' as a user would, and makes the SQLite files and folders the tests work on.
@@ -96,18 +98,30 @@ Friend Module Ui
     End Function
 
     ''' <summary>
-    ''' Selects folder in a folder dialog's tree and presses OK.
+    ''' Opens a folder dialog's tree down to folder, selects it and presses OK.
     ''' </summary>
     Function ChooseFolder(folder As String) As Action(Of Form)
         Return Sub(dialog)
                    Dim tree = AllControls(dialog).OfType(Of TreeView).First()
-                   tree.GetType().GetMethod("SetSelectedPath", Hidden).Invoke(tree, {folder})
+                   Dim node = tree.Nodes(0)
+                   Do Until RealPath(node) = folder
+                       node.Expand()
+                       node = node.Nodes.Cast(Of TreeNode).First(Function(n) (folder & "/").StartsWith(RealPath(n).TrimEnd("/"c) & "/"))
+                   Loop
+                   tree.SelectedNode = node
                    Press("OK")(dialog)
                End Sub
     End Function
 
+    Private Function RealPath(node As TreeNode) As String
+        Return CStr(node.GetType().GetField("realPath", Hidden).GetValue(node))
+    End Function
+
+    ''' <summary>
+    ''' A new folder in the home folder, which the tests' run makes anew.
+    ''' </summary>
     Function NewFolder() As String
-        Dim folder = Path.Combine(Path.GetTempPath(), "fenreno-" & Guid.NewGuid().ToString("N"))
+        Dim folder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
         Return folder
     End Function
