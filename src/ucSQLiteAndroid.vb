@@ -298,6 +298,13 @@ Public Class ucSQLiteAndroid
     End Sub
 
     Private Sub btn_export_Click(sender As Object, e As EventArgs) Handles btn_export.Click
+        ' Mono's shell execute gives up before it calls the desktop's opener, so under Mono the
+        ' folder is handed to xdg-open directly, with the "\" that the program joins paths with
+        ' turned round.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            System.Diagnostics.Process.Start("xdg-open", """" & My.Settings.myOutputPath.Replace("\", "/") & """")
+            Return
+        End If
         System.Diagnostics.Process.Start(My.Settings.myOutputPath)
 
     End Sub
