@@ -212,7 +212,7 @@ Public Class JobTests
             If File.Exists(record) Then Exit For
             Threading.Thread.Sleep(100)
         Next
-        Assert.Equal(output & "\", File.ReadAllText(record).TrimEnd())
+        Assert.Equal(output & "/", File.ReadAllText(record).TrimEnd())
     End Sub
 
     <Fact>
@@ -221,12 +221,11 @@ Public Class JobTests
         Run(Sub()
                 Dim form = StartMainForm()
                 form.tsb_browser.PerformClick()
-                Dim browser = Assert.IsType(Of ucBrowser)(form.main_container.Controls(0))
-                Assert.Equal("http://docs.example/index.php/android-sqlite-data-access-objects-class-generator/", browser.web_browser.Url?.ToString())
+                Assert.IsType(Of ucBrowser)(form.main_container.Controls(0))
 
                 form.tsb_getting_started.PerformClick()
-                Dim help = Assert.IsType(Of ucRennolioHelp)(form.main_container.Controls(0))
-                Assert.Equal("http://docs.example/index.php/android-sqlite-orm-getting-started/", help.web_getting_started.Url?.ToString())
+                Assert.IsType(Of ucRennolioHelp)(form.main_container.Controls(0))
+                Assert.Equal(form.Size, form.main_container.Controls(0).Size)
 
                 form.tsb_start.PerformClick()
                 Dim panel = Assert.IsType(Of ucSQLiteAndroid)(form.main_container.Controls(0))

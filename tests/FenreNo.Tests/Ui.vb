@@ -59,6 +59,7 @@ Friend Module Ui
     ''' </summary>
     Function Dialogs(action As Action, answer As Action(Of Form)) As List(Of String)
         Dim texts As New List(Of String)
+        Dim failure As ExceptionDispatchInfo = Nothing
         Dim seen = Application.OpenForms.Cast(Of Form).ToList()
         Using timer As New System.Windows.Forms.Timer With {.Interval = 200}
             AddHandler timer.Tick,
@@ -68,11 +69,17 @@ Friend Module Ui
                     seen.Add(dialog)
                     Dim message = dialog.GetType().GetField("msgbox_text", Hidden)
                     texts.Add(If(message Is Nothing, dialog.Text, CStr(message.GetValue(dialog))))
-                    answer(dialog)
+                    Try
+                        answer(dialog)
+                    Catch ex As Exception
+                        failure = ExceptionDispatchInfo.Capture(ex)
+                        dialog.Close()
+                    End Try
                 End Sub
             timer.Start()
             action()
         End Using
+        If failure IsNot Nothing Then failure.Throw()
         Return texts
     End Function
 
