@@ -1,13 +1,6 @@
 Namespace My
+    ' The program starts through My.Application, which shows MainForm and ends when it closes.
     Partial Friend Class MyApplication
-        Public Sub New()
-            MyBase.New(Global.Microsoft.VisualBasic.ApplicationServices.AuthenticationMode.Windows)
-            Me.IsSingleInstance = False
-            Me.EnableVisualStyles = True
-            Me.SaveMySettingsOnExit = True
-            Me.ShutdownStyle = Global.Microsoft.VisualBasic.ApplicationServices.ShutdownMode.AfterMainFormCloses
-        End Sub
-
         Protected Overrides Sub OnCreateMainForm()
             Me.MainForm = Global.FenreNo.MainForm
         End Sub
