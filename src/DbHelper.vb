@@ -9,6 +9,7 @@ Public Class DbHelper
     ''' </summary>
     Public Shared Function load_all_tables() As DataTable
         Dim dbManager As SQLiteDbManager = SQLiteDbManager.getInstance("")
+        DbError = String.Empty
         Dim sql_load As String = "SELECT type,name,tbl_name,rootpage,sql FROM sqlite_master WHERE type = 'table' and tbl_name <> 'android_metadata' and tbl_name not like 'sqlite%'"
         Dim dt As DataTable = dbManager.getDatatable(sql_load)
         If Not String.IsNullOrEmpty(dbManager.getErrorMsg) Then
@@ -21,6 +22,7 @@ Public Class DbHelper
     Public Shared Function load_all_columns(_table_name) As DataTable
         Dim dbManager As SQLiteDbManager = SQLiteDbManager.getInstance("")
         Dim dt As DataTable = Nothing
+        DbError = String.Empty
 
         ' The name is wrapped in double quotes with inner quotes doubled, so a name with spaces or
         ' quotes stays one identifier. Appending "" turns Nothing into an empty name.
@@ -29,8 +31,7 @@ Public Class DbHelper
         If Not String.IsNullOrEmpty(dbManager.getErrorMsg) Then
             DbError = dbManager.getErrorMsg
         End If
-        ' Key handling runs only while DbError is empty. DbError is shared and nothing here clears
-        ' it.
+        ' Key handling runs only when this load set no DbError.
         If String.IsNullOrEmpty(DbError) Then
             Dim NOT_HAS_ID As Boolean = False
             ' The first column named ID or _ID in any case, or with pk 1, sets the flag and ends

@@ -74,9 +74,9 @@ Public Class ucSQLiteAndroid
             MsgBox(DbHelper.DbError)
         End If
         If (dt.Rows.Count > 0) Then
-            listbox_tables.DataSource = dt
             listbox_tables.DisplayMember = "tbl_name"
             listbox_tables.ValueMember = "tbl_name"
+            listbox_tables.DataSource = dt
             ' Called after ValueMember is set, so SelectedValue is the table name and the grid
             ' shows the first table.
             load_columns()
