@@ -77,9 +77,16 @@ Public Class JobTests
     <Fact>
     Public Sub START_lists_the_user_tables_and_the_first_ones_columns()
         Dim db = PersonDatabase()
-        Save("", "")
+        Dim text = Path.Combine(NewFolder(), "notes.db")
+        File.WriteAllText(text, New String("x"c, 200))
+        Save(text, "")
         Run(Sub()
                 Dim panel = Ui.Panel(StartMainForm())
+                Dim refused = Dialogs(Sub() panel.btn_start.PerformClick(), Press("OK"))
+                Assert.StartsWith("file is not a database", refused(0))
+                Assert.Equal("No tables found" & vbNewLine & vbNewLine & text, refused(1))
+
+                panel.Tab_Main.SelectedTab = panel.tp_sqlite_connect
                 Dialogs(Sub() panel.btn_select_sqlite.PerformClick(), ChooseFile(db))
                 Dim shown = Dialogs(Sub() panel.btn_start.PerformClick(), Press("OK"))
 
