@@ -278,13 +278,10 @@ Public Class SQLiteJavaGen
         sb.AppendLine(TAB2 & "database_open();")
         sb.AppendLine(TAB2 & String.Format("Cursor cursor = database.query(DbSchema.Table_{0}.TABLE_NAME,allColumns, {1}, {2}, null, null, null,null);", cname, strSelection, strSelectionArgs))
         sb.AppendLine()
-        ' Only moveToFirst is guarded. cursorTo<Class> still runs on the cursor as it stands, so a
-        ' missing row reaches the getters with the cursor before its first row.
-        sb.AppendLine(TAB2 & "if (cursor != null)")
-        sb.AppendLine(TAB3 & "cursor.moveToFirst();")
-        sb.AppendLine()
-        sb.AppendLine(TAB2 & String.Format("{0} {1} = new {0}();", cname, mVar))
-        sb.AppendLine(TAB2 & String.Format("{0} = cursorTo{1}(cursor);", mVar, cname))
+        ' A key that matches no row returns null; the cursor and database are closed either way.
+        sb.AppendLine(TAB2 & String.Format("{0} {1} = null;", cname, mVar))
+        sb.AppendLine(TAB2 & "if (cursor != null && cursor.moveToFirst())")
+        sb.AppendLine(TAB3 & String.Format("{0} = cursorTo{1}(cursor);", mVar, cname))
         sb.AppendLine()
 
         sb.AppendLine(TAB2 & "cursor.close();")

@@ -157,7 +157,10 @@ Public Class JobTests
                 Assert.Equal(files, panel.lb_generatedFiles.Items.Cast(Of String))
                 Assert.Equal(File.ReadAllText(Path.Combine(output, "DbManager.java")), panel.fctb_class.Text)
                 Assert.Same(panel.tp_generated, panel.Tab_Main.SelectedTab)
-                Assert.Contains("public class PersonDS extends DbManager {", File.ReadAllText(Path.Combine(output, "PersonDS.java")))
+                Dim personDS = File.ReadAllText(Path.Combine(output, "PersonDS.java"))
+                Assert.Contains("public class PersonDS extends DbManager {", personDS)
+                Assert.Contains("Person person = null;", personDS)
+                Assert.Contains("if (cursor != null && cursor.moveToFirst())", personDS)
 
                 panel.Tab_Main.SelectedTab = panel.tp_sqlite_connect
                 panel.chk_gen_db_manager.Checked = False
