@@ -44,8 +44,7 @@ Public Class DataMapping
                 cur_type = "String"
             Case "BIT", "BOOL"
                 cur_type = "Boolean"
-            ' INT alone is not listed here and maps to String, unlike in data_type.
-            Case "SMALLINT", "INTEGER", "BIGINT"
+            Case "INT", "SMALLINT", "INTEGER", "BIGINT"
                 cur_type = "Int"
             Case "DOUBLE", "REAL"
                 cur_type = "Double"

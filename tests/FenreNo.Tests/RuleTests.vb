@@ -65,7 +65,7 @@ Public Class RuleTests
         Assert.Equal("String", DataMapping.data_type(""))
 
         Assert.Equal("Int", DataMapping.bundle_data_type("bigint(20)"))
-        Assert.Equal("String", DataMapping.bundle_data_type("INT"))
+        Assert.Equal("Int", DataMapping.bundle_data_type("INT"))
         Assert.Equal("Blob", DataMapping.bundle_data_type("BLOB"))
         Assert.Equal("Boolean", DataMapping.bundle_data_type("bool"))
         Assert.Equal("String", DataMapping.bundle_data_type("money"))
