@@ -188,19 +188,21 @@ Public Class SQLiteDbManager
         bErrorStatus = False
 
         Try
-            Dim sybaseConn As New SQLiteConnection(connectionString)
-            Dim command As New SQLiteCommand
+            Using sybaseConn As New SQLiteConnection(connectionString)
+                Using command As New SQLiteCommand
 
-            sybaseConn.Open()
-            command.Connection = sybaseConn
-            command.CommandText = strsql
-            objRet = command.ExecuteScalar
+                    sybaseConn.Open()
+                    command.Connection = sybaseConn
+                    command.CommandText = strsql
+                    objRet = command.ExecuteScalar
 
-            ' A NULL result becomes "". No row at all leaves Nothing, and so does a failure.
-            If IsDBNull(objRet) Then
-                objRet = ""
-            End If
-            sybaseConn.Close()
+                    ' A NULL result becomes "". No row at all leaves Nothing, and so does a failure.
+                    If IsDBNull(objRet) Then
+                        objRet = ""
+                    End If
+                    sybaseConn.Close()
+                End Using
+            End Using
         Catch ex As Exception
             setErrorMsg(ex, strsql)
         End Try
