@@ -23,6 +23,7 @@ Public Class ucBrowser
 
     Private Sub web_browser_Navigating(sender As Object, e As WebBrowserNavigatingEventArgs) Handles web_browser.Navigating
         ' Keep the loading notice above the browser, which overlaps it.
+        Label1.Text = "Loading..."
         Label1.BringToFront()
     End Sub
 End Class

@@ -23,6 +23,7 @@ Public Class ucRennolioHelp
     End Sub
 
     Private Sub web_getting_started_Navigating(sender As Object, e As WebBrowserNavigatingEventArgs) Handles web_getting_started.Navigating
+        Label1.Text = "Loading..."
         Label1.BringToFront()
     End Sub
 End Class
