@@ -66,11 +66,11 @@ Public Class SQLiteDbManager
                 Using cmd As New SQLiteCommand(strsql, myCon)
                     myCon.Open()
                     ' The adapter builds its own command from the same SQL and connection.
-                    Using myApter As New SQLiteDataAdapter(strsql, myCon)
+                    Using myAdapter As New SQLiteDataAdapter(strsql, myCon)
                         If sTableName <> "" Then
-                            myApter.Fill(ds, sTableName)
+                            myAdapter.Fill(ds, sTableName)
                         Else
-                            myApter.Fill(ds)
+                            myAdapter.Fill(ds)
                         End If
                     End Using
                 End Using
@@ -94,8 +94,8 @@ Public Class SQLiteDbManager
             Using myCon As New SQLiteConnection(connectionString)
                 Using cmd As New SQLiteCommand(strsql, myCon)
                     myCon.Open()
-                    Using myApter As New SQLiteDataAdapter(strsql, myCon)
-                        myApter.Fill(dt)
+                    Using myAdapter As New SQLiteDataAdapter(strsql, myCon)
+                        myAdapter.Fill(dt)
                     End Using
                 End Using
             End Using
@@ -165,17 +165,17 @@ Public Class SQLiteDbManager
         Dim MyDataReader As SQLiteDataReader = Nothing
         bErrorStatus = False
 
-        Dim sybaseConn As SQLiteConnection = Nothing
+        Dim myCon As SQLiteConnection = Nothing
         Try
-            sybaseConn = New SQLiteConnection(connectionString)
-            Using command As New SQLiteCommand(strsql, sybaseConn)
-                sybaseConn.Open()
+            myCon = New SQLiteConnection(connectionString)
+            Using command As New SQLiteCommand(strsql, myCon)
+                myCon.Open()
                 ' CloseConnection ties the connection to the reader. The caller owns the reader
                 ' and must close it to release the file. Nothing is returned on failure.
                 MyDataReader = command.ExecuteReader(CommandBehavior.CloseConnection)
             End Using
         Catch ex As Exception
-            If sybaseConn IsNot Nothing Then sybaseConn.Close()
+            If myCon IsNot Nothing Then myCon.Close()
             setErrorMsg(ex, strsql)
         End Try
         Return MyDataReader
@@ -188,11 +188,11 @@ Public Class SQLiteDbManager
         bErrorStatus = False
 
         Try
-            Using sybaseConn As New SQLiteConnection(connectionString)
+            Using myCon As New SQLiteConnection(connectionString)
                 Using command As New SQLiteCommand
 
-                    sybaseConn.Open()
-                    command.Connection = sybaseConn
+                    myCon.Open()
+                    command.Connection = myCon
                     command.CommandText = strsql
                     objRet = command.ExecuteScalar
 
@@ -200,7 +200,7 @@ Public Class SQLiteDbManager
                     If IsDBNull(objRet) Then
                         objRet = ""
                     End If
-                    sybaseConn.Close()
+                    myCon.Close()
                 End Using
             End Using
         Catch ex As Exception
@@ -210,24 +210,24 @@ Public Class SQLiteDbManager
     End Function
 
     Public Function getSeqKey(ByVal strSQL As String) As Integer
-        Dim sybCon As New SQLiteConnection(connectionString)
-        Dim sybCmd As New SQLiteCommand
+        Dim myCon As New SQLiteConnection(connectionString)
+        Dim myCmd As New SQLiteCommand
         Dim result As Integer
 
         bErrorStatus = False
         Try
-            sybCmd.Connection = sybCon
-            sybCmd.CommandText = strSQL
-            sybCon.Open()
+            myCmd.Connection = myCon
+            myCmd.CommandText = strSQL
+            myCon.Open()
 
             ' CInt rounds halves to even (2.5 gives 2) and throws on DBNull or values beyond
             ' Int32. Those cases are caught and 0 is returned.
-            result = CInt(sybCmd.ExecuteScalar())
+            result = CInt(myCmd.ExecuteScalar())
         Catch ex As Exception
             setErrorMsg(ex, strSQL)
         Finally
-            sybCmd.Dispose()
-            sybCon.Close()
+            myCmd.Dispose()
+            myCon.Close()
         End Try
         Return result
     End Function
