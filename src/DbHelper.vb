@@ -33,29 +33,29 @@ Public Class DbHelper
         End If
         ' Key handling runs only when this load set no DbError.
         If String.IsNullOrEmpty(DbError) Then
-            Dim NOT_HAS_ID As Boolean = False
+            Dim HAS_ID As Boolean = False
             ' The first column named ID or _ID in any case, or with pk 1, sets the flag and ends
             ' the scan.
             For Each dcols As DataRow In dt.Rows
                 If dcols("name").ToUpper = "_ID" Or dcols("name").ToUpper = "ID" Then
-                    NOT_HAS_ID = True
+                    HAS_ID = True
                     Exit For
                 End If
                 If dcols("pk") = "1" Then
-                    NOT_HAS_ID = True
+                    HAS_ID = True
                     Exit For
                 End If
             Next
 
-            If NOT_HAS_ID = False Then
-                Dim drReport As DataRow = dt.NewRow
-                drReport("cid") = "0"
-                drReport("name") = "_ID"
-                drReport("type") = "INTEGER"
-                drReport("notnull") = "1"
-                drReport("dflt_value") = ""
-                drReport("pk") = "1"
-                dt.Rows.InsertAt(drReport, 0)
+            If HAS_ID = False Then
+                Dim drId As DataRow = dt.NewRow
+                drId("cid") = "0"
+                drId("name") = "_ID"
+                drId("type") = "INTEGER"
+                drId("notnull") = "1"
+                drId("dflt_value") = ""
+                drId("pk") = "1"
+                dt.Rows.InsertAt(drId, 0)
             End If
 
             ' Renumbers cid by position, so columns a and b with an added key become _ID, a, b
