@@ -48,7 +48,7 @@ Public Class SQLiteDBSchemaGen
         Dim strClassName As String = String.Empty
 
         'Create Header
-        mSchema.AppendLine(createShcemaHeader)
+        mSchema.AppendLine(createSchemaHeader)
 
         'create SQL for each table
         For Each mTable In table_list
@@ -130,13 +130,13 @@ Public Class SQLiteDBSchemaGen
             mSchema.AppendLine(TAB1 & "}" & vbCrLf)
         Next
 
-        ' Closes the DbSchema class that was opened in createShcemaHeader.
+        ' Closes the DbSchema class that was opened in createSchemaHeader.
         mSchema.AppendLine("}")
 
         'write to file
         Try
 
-            Utils.WriteClassToDesk(String.Format("{0}DbSchema.java", outPath), mSchema.ToString)
+            Utils.WriteClassToDisk(String.Format("{0}DbSchema.java", outPath), mSchema.ToString)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -164,7 +164,7 @@ Public Class SQLiteDBSchemaGen
 
     End Function
 
-    Private Function createShcemaHeader() As String
+    Private Function createSchemaHeader() As String
 
         Dim mHeader As New System.Text.StringBuilder
 

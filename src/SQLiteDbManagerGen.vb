@@ -151,7 +151,7 @@ Public Class SQLiteDbManagerGen
         ' If the write fails the error is only shown in a message box, and the text is still
         ' returned.
         Try
-            Utils.WriteClassToDesk(String.Format("{0}DbManager.java", outPath), strManager.ToString())
+            Utils.WriteClassToDisk(String.Format("{0}DbManager.java", outPath), strManager.ToString())
 
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -65,11 +65,11 @@ Public Class SQLiteJavaGen
             fileText = String.Empty
             fileText = GenClass(tbl, dtCols)
             ' The model file carries no prefix or suffix. Only the data-access class uses them.
-            Utils.WriteClassToDesk(mOutputPath & Utils.ToTitleCase(tbl) & ".java", fileText)
+            Utils.WriteClassToDisk(mOutputPath & Utils.ToTitleCase(tbl) & ".java", fileText)
 
             fileText = String.Empty
             fileText = GenDBClass(tbl, dtCols)
-            Utils.WriteClassToDesk(String.Format("{0}{1}{2}{3}.java", mOutputPath, getPrefix(), Utils.ToTitleCase(tbl), getPostFix()), fileText)
+            Utils.WriteClassToDisk(String.Format("{0}{1}{2}{3}.java", mOutputPath, getPrefix(), Utils.ToTitleCase(tbl), getPostFix()), fileText)
 
         Next
 

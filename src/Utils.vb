@@ -74,11 +74,11 @@ Public Class Utils
         Return New System.Text.UTF8Encoding(False)
     End Function
 
-    Public Shared Function WriteClassToDesk(file_name As String, file_context As String) As Boolean
+    Public Shared Function WriteClassToDisk(file_name As String, file_content As String) As Boolean
         Dim isOK As Boolean = True
         Try
             ' False means overwrite. Any exception is swallowed and reported only as False.
-            My.Computer.FileSystem.WriteAllText(file_name, file_context, False, GetEncoding)
+            My.Computer.FileSystem.WriteAllText(file_name, file_content, False, GetEncoding)
         Catch ex As Exception
             isOK = False
         End Try
