@@ -45,9 +45,9 @@ Public Class MainForm
             ' Settings are saved only while the generator panel is shown. For the browser or help
             ' panel, TryCast yields Nothing, the call throws, and the empty Catch lets the form
             ' close without saving.
-            Dim oo As ucSQLiteAndroid = TryCast(main_container.Controls(0), ucSQLiteAndroid)
+            Dim oSQLite As ucSQLiteAndroid = TryCast(main_container.Controls(0), ucSQLiteAndroid)
 
-            oo.save_settings("")
+            oSQLite.save_settings("")
         Catch ex As Exception
 
         End Try

@@ -246,7 +246,7 @@ Public Class SQLiteJavaGen
         sb.AppendLine(createUpdateRecord(tname, dtCols))
         sb.AppendLine(createDeleteRecord(tname, dtCols))
         sb.AppendLine(createDeleteRecord2(tname, dtCols))
-        sb.AppendLine(createDeleteRecord3(tname, dtCols))
+        sb.AppendLine(createDeleteAllRecords(tname, dtCols))
 
         sb.AppendLine(createContentValue(tname, dtCols))
         sb.AppendLine(createCursorToObject(tname, dtCols))
@@ -441,7 +441,7 @@ Public Class SQLiteJavaGen
         Return sb.ToString
     End Function
 
-    Private Function createDeleteRecord3(tname As String, dtCols As DataTable) As String
+    Private Function createDeleteAllRecords(tname As String, dtCols As DataTable) As String
         Dim sb As New StringBuilder
         sb.AppendLine(TAB1 & "public static int deleteAllRecords() {")
         sb.AppendLine(TAB2 & "database_open();")
