@@ -1,7 +1,7 @@
 Public Class frmTableConfig
     ''' <summary>
-    ''' The keys of the form values that the generators read, as the numbers that
-    ''' btn_Generate_Click gives them.
+    ''' The keys of the form values that the generators read; btn_Generate_Click stores the
+    ''' database name and version under them.
     ''' </summary>
     Public Enum enuFormVar
         DB_Name = 2

@@ -198,7 +198,7 @@ Public Class ucSQLiteAndroid
         End If
     End Sub
 
-    Private Sub lb_tables_SelectedIndexChanged(sender As Object, e As EventArgs) Handles listbox_tables.SelectedIndexChanged
+    Private Sub listbox_tables_SelectedIndexChanged(sender As Object, e As EventArgs) Handles listbox_tables.SelectedIndexChanged
         load_columns()
     End Sub
 
@@ -261,8 +261,8 @@ Public Class ucSQLiteAndroid
                 ' database name and version.
                 package_settings.Add(CStr(0), txt_dbClass_prefix.Text.Trim())
                 package_settings.Add(CStr(1), txt_dbClass_postfix.Text.Trim())
-                package_settings.Add(CStr(2), txt_db_name.Text.Trim())
-                package_settings.Add(CStr(3), txt_db_version.Text.Trim())
+                package_settings.Add(CStr(frmTableConfig.enuFormVar.DB_Name), txt_db_name.Text.Trim())
+                package_settings.Add(CStr(frmTableConfig.enuFormVar.DB_Version), txt_db_version.Text.Trim())
 
                 For Each checked_item In listbox_tables.CheckedItems
                     ' With DisplayMember set to tbl_name, this yields the table name rather than
