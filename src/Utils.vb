@@ -26,7 +26,7 @@ Public Class Utils
     ''' Returns "" on cancel. Otherwise the chosen path gets a trailing backslash so a file name can
     ''' be appended: C:\out gives C:\out\.
     ''' </summary>
-    Public Shared Function SelectDirectoryPath(Optional ByVal title As String = "", Optional ByVal current_folder As String = "C:\") As Object
+    Public Shared Function SelectDirectoryPath(Optional ByVal title As String = "", Optional ByVal current_folder As String = "C:\") As String
         If String.IsNullOrEmpty(title) Then
             title = "Select Output Files Path"
         End If
@@ -66,7 +66,7 @@ Public Class Utils
 
     Public Shared Function GetCurrentFolder() As String
         ' This is the working directory of the process, not necessarily the executable's folder.
-        Return Directory.GetCurrentDirectory.ToString
+        Return Directory.GetCurrentDirectory
     End Function
 
     Public Shared Function GetEncoding() As System.Text.UTF8Encoding

@@ -157,8 +157,7 @@ Public Class ucSQLiteAndroid
 
     Private Sub btn_browse_path_Click(sender As Object, e As EventArgs) Handles btn_browse_path.Click
         Dim defPath As String = Directory.GetCurrentDirectory() & "\"
-        Dim selectedPath As String = String.Empty
-        selectedPath = CStr(Utils.SelectDirectoryPath("Select Classes Output Path", defPath))
+        Dim selectedPath As String = Utils.SelectDirectoryPath("Select Classes Output Path", defPath)
 
         If Not String.IsNullOrEmpty(selectedPath) Then
             txt_output_path.Text = selectedPath
