@@ -27,10 +27,8 @@ Public Class MainForm
     Private Sub size_changed()
         Try
 
-            Dim H As Integer = Me.Height
-            Dim W As Integer = Me.Width
-            main_container.Controls(0).Height = H
-            main_container.Controls(0).Width = W
+            main_container.Controls(0).Height = Me.Height
+            main_container.Controls(0).Width = Me.Width
         Catch ex As Exception
 
         End Try

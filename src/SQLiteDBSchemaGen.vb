@@ -43,9 +43,7 @@ Public Class SQLiteDBSchemaGen
     Function createDBSchemaClass() As String
 
         Dim strTable As String = ""
-        Dim output As String = ""
         Dim outPath As String = My.Settings.myOutputPath
-        Dim strClassName As String = String.Empty
 
         'Create Header
         mSchema.AppendLine(createSchemaHeader)
@@ -75,7 +73,6 @@ Public Class SQLiteDBSchemaGen
 
             Dim strSql As String = ""
             For Each row As DataRow In dtCols.Rows
-                Dim mColumn As String = row("name").ToUpper
                 If isPrimaryKey(row) Then
                     Dim isAuto As Boolean = True
                     Dim mType As String = row("type").ToUpper

@@ -20,7 +20,6 @@ Public Class SQLiteDbManager
         ' A non-empty name always replaces the shared instance. An empty name reuses it, and
         ' builds one with an empty file name only when none exists.
         If instance Is Nothing OrElse Not String.IsNullOrEmpty(dbName) Then
-            instance = Nothing
             instance = New SQLiteDbManager(dbName)
         End If
         Return instance

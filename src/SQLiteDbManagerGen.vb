@@ -28,11 +28,9 @@ Public Class SQLiteDbManagerGen
     ''' </summary>
     Shared Function CreateDbManagerClass(ByVal _table_list As List(Of String))
 
-        Dim output As String = ""
         table_list = _table_list
-        output &= GenDbManagerClass()
 
-        Return output
+        Return GenDbManagerClass()
 
     End Function
 
@@ -42,7 +40,6 @@ Public Class SQLiteDbManagerGen
         ' The path is joined to the file name with no separator, so it must already end in one:
         ' "C:\out\" gives "C:\out\DbManager.java".
         Dim outPath As String = My.Settings.myOutputPath
-        Dim strTable As String = String.Empty
 
         strManager.AppendLine("package " & My.Settings.myLastPackageName & ";")
         strManager.AppendLine()

@@ -23,8 +23,7 @@ Public Class SQLiteJavaGen
     End Sub
 
     Private Function getFormVar(mValue As String) As String
-        Dim value As String
-        value = ""
+        Dim value As String = ""
         If frmVars.ContainsKey(mValue) Then
             value = frmVars(mValue)
         End If
@@ -42,8 +41,7 @@ Public Class SQLiteJavaGen
     End Function
 
     Private Function getPrefix() As String
-        Dim value As String = getFormVar(0)
-        Return value
+        Return getFormVar(0)
     End Function
 
 
@@ -52,7 +50,6 @@ Public Class SQLiteJavaGen
         ' The output path is joined to file names with no separator, so the setting must already
         ' end in one.
         Dim mOutputPath As String = My.Settings.myOutputPath
-        Dim mValues As String = String.Empty
         Dim dtCols As New DataTable
         Dim fileText As String = String.Empty
 
@@ -62,12 +59,10 @@ Public Class SQLiteJavaGen
             mDBClass = New StringBuilder
             dtCols = DbHelper.load_all_columns(tbl)
 
-            fileText = String.Empty
             fileText = GenClass(tbl, dtCols)
             ' The model file carries no prefix or suffix. Only the data-access class uses them.
             Utils.WriteClassToDisk(mOutputPath & Utils.ToTitleCase(tbl) & ".java", fileText)
 
-            fileText = String.Empty
             fileText = GenDBClass(tbl, dtCols)
             Utils.WriteClassToDisk(String.Format("{0}{1}{2}{3}.java", mOutputPath, getPrefix(), Utils.ToTitleCase(tbl), getPostFix()), fileText)
 
@@ -78,11 +73,10 @@ Public Class SQLiteJavaGen
         Return fileText
     End Function
 
-    Private Function GenClass(mTableName As String, dtCols As DataTable) As String
+    Private Function GenClass(tname As String, dtCols As DataTable) As String
         Dim sb As New StringBuilder
         Dim varNames As String = ""
         Dim params As String = ""
-        Dim tname As String = mTableName
 
         ' The column table is read several times in the same row order, so constants, fields,
         ' constructor parameters and accessors all come out in one column order.
@@ -197,10 +191,9 @@ Public Class SQLiteJavaGen
 
     End Function
 
-    Private Function GenDBClass(mTableName As String, dtCols As DataTable) As String
+    Private Function GenDBClass(tname As String, dtCols As DataTable) As String
 
         Dim sb As New StringBuilder
-        Dim tname As String = mTableName
         sb.AppendLine("package " & My.Settings.myLastPackageName & ";")
         sb.AppendLine()
 
